@@ -15,14 +15,14 @@ Public Class Form1
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'LINKCHAPTER GRID
-        fsLinkCHPT = New IO.FileStream(Application.StartupPath & "\Chapters.xml", FileMode.Open)
+        fsLinkCHPT = New IO.FileStream(Application.StartupPath & "\Chapters.xml", FileMode.Open, FileAccess.Read)
         dtsetLinkCHPT.Clear()
         dtsetLinkCHPT.ReadXml(fsLinkCHPT)
         fsLinkCHPT.Close()
         C1TrueDBGrid1.DataSource = dtsetLinkCHPT.Tables(0)
 
         'COUNTRY GRID
-        fsLinkCTRY = New IO.FileStream(Application.StartupPath & "\Nations.xml", FileMode.Open)
+        fsLinkCTRY = New IO.FileStream(Application.StartupPath & "\Nations.xml", FileMode.Open, FileAccess.Read)
         dtsetLinkCTRY.Clear()
         dtsetLinkCTRY.ReadXml(fsLinkCTRY)
         fsLinkCTRY.Close()
@@ -34,7 +34,7 @@ Public Class Form1
         C1TrueDBGrid2.Splits(0).DisplayColumns(3).Visible = False
 
         'AOP5D
-        fsLinkdata = New IO.FileStream(Application.StartupPath & "\AOP5D.xml", FileMode.Open)
+        fsLinkdata = New IO.FileStream(Application.StartupPath & "\AOP5D.xml", FileMode.Open, FileAccess.Read)
         dtsetLinkdata.Clear()
         dtsetLinkdata.ReadXml(fsLinkdata)
         fsLinkdata.Close()
@@ -95,7 +95,7 @@ Public Class Form1
             Dim LinkView As DataView
 
             'LINKDATA GET DATA
-            fsLinkdata = New IO.FileStream(Application.StartupPath & "\AOP5D.xml", FileMode.Open)
+            fsLinkdata = New IO.FileStream(Application.StartupPath & "\AOP5D.xml", FileMode.Open, FileAccess.Read)
             ' Clearing first keeps ReadXml from adding the file's rows on top of the ones already
             ' loaded.
             dtsetLinkdata.Clear()
@@ -155,7 +155,7 @@ Public Class Form1
             Dim LinkView As DataView
 
             'LINKDATA GET DATA
-            fsLinkdata = New IO.FileStream(Application.StartupPath & "\AOP5D.xml", FileMode.Open)
+            fsLinkdata = New IO.FileStream(Application.StartupPath & "\AOP5D.xml", FileMode.Open, FileAccess.Read)
             dtsetLinkdata.Clear()
             dtsetLinkdata.ReadXml(fsLinkdata)
             fsLinkdata.Close()

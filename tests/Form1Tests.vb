@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports C1.Win.C1TrueDBGrid
@@ -52,7 +53,9 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub LoadFillsTheThreeGridsAndHidesTheNamedColumns()
-        Using form As Form1 = Open()
+        ' Another reader holds AOP5D.xml open, which lets no writer in.
+        Using reader As New FileStream(Path.Combine(Application.StartupPath, "AOP5D.xml"), FileMode.Open, FileAccess.Read, FileShare.Read),
+              form As Form1 = Open()
             Assert.Equal({"01", "12", "84"}, Texts(form.C1TrueDBGrid1, "CHPT"))
             Assert.Equal({"BELGIUM", "USA"}, Texts(form.C1TrueDBGrid2, "COUNTRYNAME"))
             Assert.Equal({"010121", "010121", "120190", "120721", "847130", "847150"}, Texts(form.C1TrueDBGrid3, "SN"))
