@@ -64,8 +64,12 @@ Public Class Form1
                     LinkFilter = LinkFilter & "[" & C1TrueDBGrid3.Columns("COUNTRY").Caption & "]='" & ct & "' OR"
                 Next
             Else
-                ' If chapters are picked but no countries, this loop never runs and the filter is
-                ' empty.
+                ' If chapters are picked but no countries, each chapter gives its own clause.
+                If C1TrueDBGrid2.SelectedRows.Count = 0 Then
+                    For i As Integer = 0 To C1TrueDBGrid1.SelectedRows.Count - 1
+                        LinkFilter = LinkFilter & "[" & C1TrueDBGrid3.Columns("SN").Caption & "] LIKE'" & C1TrueDBGrid1.Columns("CHPT").CellText(C1TrueDBGrid1.SelectedRows(i)) & "%' OR"
+                    Next
+                End If
                 For l As Integer = 0 To C1TrueDBGrid2.SelectedRows.Count - 1
                     For i As Integer = 0 To C1TrueDBGrid1.SelectedRows.Count - 1
 

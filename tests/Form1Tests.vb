@@ -93,5 +93,6 @@ Public Class Form1Tests
     Public Sub MatchingRecordsOnlyFiltersByThePickedNationsAndTheirChapters()
         Assert.Equal({"010121 BEL", "120190 BEL", "847150 BEL"}, Search({}, {0}, True))
         Assert.Equal({"010121 BEL", "010121 USA"}, Search({0}, {0, 1}, True))
+        Assert.Equal({"010121 BEL", "010121 USA"}, Search({0}, {}, True))
     End Sub
 End Class
