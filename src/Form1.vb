@@ -188,12 +188,12 @@ Public Class Form1
         If hitInfo <> -1 Then
             ' A click on a selected row deselects it, and a click on any other row adds it, so
             ' several rows can be picked without modifier keys.
-            Dim index As Integer = C1TrueDBGrid1.SelectedRows.IndexOf(hitInfo)
+            Dim index As Integer = C1TrueDBGrid1.SelectedRows.IndexOf(C1TrueDBGrid1.RowBookmark(hitInfo))
             If index <> -1 Then
 
                 C1TrueDBGrid1.SelectedRows.RemoveAt(index)
             Else
-                C1TrueDBGrid1.SelectedRows.Add(hitInfo)
+                C1TrueDBGrid1.SelectedRows.Add(C1TrueDBGrid1.RowBookmark(hitInfo))
             End If
         End If ' End of hitTest conditional.
     End Sub
@@ -202,12 +202,12 @@ Public Class Form1
         Dim hitInfo As Integer = C1TrueDBGrid2.RowContaining(e.Y)
 
         If hitInfo <> -1 Then
-            Dim index As Integer = C1TrueDBGrid2.SelectedRows.IndexOf(hitInfo)
+            Dim index As Integer = C1TrueDBGrid2.SelectedRows.IndexOf(C1TrueDBGrid2.RowBookmark(hitInfo))
             If index <> -1 Then
 
                 C1TrueDBGrid2.SelectedRows.RemoveAt(index)
             Else
-                C1TrueDBGrid2.SelectedRows.Add(hitInfo)
+                C1TrueDBGrid2.SelectedRows.Add(C1TrueDBGrid2.RowBookmark(hitInfo))
             End If
         End If ' End of hitTest conditional.
     End Sub

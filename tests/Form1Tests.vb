@@ -77,6 +77,11 @@ Public Class Form1Tests
                 Assert.Equal({0}, grid.SelectedRows)
                 Click(grid, grid.GetRowDisplayRectangle(grid.Rows.Count - 1, False).Bottom + 10)
                 Assert.Equal({0}, grid.SelectedRows)
+                ' Scrolled down a row, a click still toggles the row under the pointer.
+                grid.Height = grid.ColumnHeadersHeight + grid.Rows(0).Height * 3 \ 2
+                grid.FirstDisplayedScrollingRowIndex = 1
+                ClickRow(grid, 1)
+                Assert.Equal({0, 1}, grid.SelectedRows)
             Next
         End Using
     End Sub

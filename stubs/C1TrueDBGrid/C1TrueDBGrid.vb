@@ -15,7 +15,7 @@ Public Class C1TrueDBGrid
     Public ReadOnly Property PreviewInfo As New PreviewInfo
     Public ReadOnly Property PrintInfo As New PrintInfo
 
-    ' The picked display rows. Exactly these rows are shown highlighted.
+    ' The picked rows, by their index in the data source. Exactly these rows are shown highlighted.
     Public Shadows ReadOnly Property SelectedRows As New List(Of Integer)
     Public ReadOnly Property Splits As Split()
 
@@ -46,9 +46,15 @@ Public Class C1TrueDBGrid
         End Get
     End Property
 
-    ' The display row at client y, or -1 where there is none.
+    ' The display row at client y, counted from the first row shown, or -1 where there is none.
     Public Function RowContaining(y As Integer) As Integer
-        Return HitTest(RowHeadersWidth \ 2, y).RowIndex
+        Dim row As Integer = HitTest(RowHeadersWidth \ 2, y).RowIndex
+        Return If(row = -1, -1, row - FirstDisplayedScrollingRowIndex)
+    End Function
+
+    ' The data source's row index of a display row.
+    Public Function RowBookmark(row As Integer) As Integer
+        Return row + FirstDisplayedScrollingRowIndex
     End Function
 
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
