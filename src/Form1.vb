@@ -26,8 +26,7 @@ Public Class Form1
         dtsetLinkCTRY.Clear()
         dtsetLinkCTRY.ReadXml(fsLinkCTRY)
         fsLinkCTRY.Close()
-        Dim datViewLinks2 As DataTable = dtsetLinkCTRY.Tables(0)
-        C1TrueDBGrid2.DataSource = datViewLinks2
+        C1TrueDBGrid2.DataSource = dtsetLinkCTRY.Tables(0)
         ' These columns are hidden by position, so Nations.xml must keep its column order.
         C1TrueDBGrid2.Splits(0).DisplayColumns(0).Visible = False
         C1TrueDBGrid2.Splits(0).DisplayColumns(1).Visible = False
@@ -38,8 +37,7 @@ Public Class Form1
         dtsetLinkdata.Clear()
         dtsetLinkdata.ReadXml(fsLinkdata)
         fsLinkdata.Close()
-        Dim ProductLinks As DataTable = dtsetLinkdata.Tables(0)
-        C1TrueDBGrid3.DataSource = ProductLinks
+        C1TrueDBGrid3.DataSource = dtsetLinkdata.Tables(0)
         C1TrueDBGrid3.Splits(0).DisplayColumns("SCOUNTRY").Visible = False
         C1TrueDBGrid3.Splits(0).DisplayColumns("FiF").Visible = False
         C1TrueDBGrid3.Splits(0).DisplayColumns(3).Visible = False
