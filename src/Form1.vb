@@ -44,7 +44,6 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim datDataLinks As DataTable
         If RadioButton2.Checked = True Then
             Dim LinkFilter As String = ""
 
@@ -103,10 +102,9 @@ Public Class Form1
             dtsetLinkdata.Clear()
             dtsetLinkdata.ReadXml(fsLinkdata)
             fsLinkdata.Close()
-            datDataLinks = dtsetLinkdata.Tables(0)
 
             'LINKDATA
-            LinkView = New DataView(datDataLinks)
+            LinkView = New DataView(dtsetLinkdata.Tables(0))
             LinkView.RowFilter = LinkFilter
             C1TrueDBGrid3.DataSource = LinkView
 
@@ -161,11 +159,10 @@ Public Class Form1
             dtsetLinkdata.Clear()
             dtsetLinkdata.ReadXml(fsLinkdata)
             fsLinkdata.Close()
-            datDataLinks = dtsetLinkdata.Tables(0)
 
 
             'LINKDATA
-            LinkView = New DataView(datDataLinks)
+            LinkView = New DataView(dtsetLinkdata.Tables(0))
             LinkView.RowFilter = LinkFilter
             C1TrueDBGrid3.DataSource = LinkView
         End If
